@@ -32,6 +32,8 @@ Public Class frmPrincipal
             lista_plantillas.Add(p)
         Next
         lista_plantillas_web = New List(Of plantilla)
+        ' The web folder exists only after a first download.
+        If Not Directory.Exists(My.Settings.dir_plantillas & "/web") Then Exit Sub
         For Each archivo As String In Directory.GetFiles(My.Settings.dir_plantillas & "/web", "*.xml")
             Dim sr As New StreamReader(archivo)
             Dim p As New plantilla
@@ -425,7 +427,7 @@ Public Class frmPrincipal
                             Dim imagen As iTextSharp.text.Image
                             If String.IsNullOrEmpty(tm.imagen(contadorPag).ruta) Then
                                 Dim v As System.Drawing.Image = New Bitmap(1, 1)
-                                imagen = iTextSharp.text.Image.GetInstance(v, BaseColor.WHITE)
+                                imagen = iTextSharp.text.Image.GetInstance(imageToByteArray(v))
                             Else
                                 imagen = iTextSharp.text.Image.GetInstance(tm.imagen(contadorPag).ruta)
                             End If
