@@ -51,6 +51,18 @@ Module Funciones
     End Function
 
     ''' <summary>
+    ''' Hands a file or an address to the system's viewer or browser. Mono's shell execute finds
+    ''' none for them, so on Unix xdg-open gets it.
+    ''' </summary>
+    Public Sub abrirEnElSistema(ruta As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & ruta & """")
+        Else
+            Process.Start(ruta)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Reads each *.xml of the template folder into lista. Where lst is given it gets each name,
     ''' in the order of lista; where pnl is given it gets a row for each template.
     ''' </summary>

@@ -51,7 +51,7 @@ Public Class frmPrincipal
     End Sub
 
     Private Sub DonarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DonarToolStripMenuItem.Click
-        Process.Start("https://www.paypal.com/cgi-bin/webscr?cmd=_donations&business=donaciones%40correo%2eexample&lc=ES&item_name=Crear%20PDF%20con%20imagenes%202&item_number=PDFCartas2&no_note=0&currency_code=EUR&bn=PP%2dDonationsBF%3abtn_donateCC_LG%2egif%3aNonHostedGuest")
+        abrirEnElSistema("https://www.paypal.com/cgi-bin/webscr?cmd=_donations&business=donaciones%40correo%2eexample&lc=ES&item_name=Crear%20PDF%20con%20imagenes%202&item_number=PDFCartas2&no_note=0&currency_code=EUR&bn=PP%2dDonationsBF%3abtn_donateCC_LG%2egif%3aNonHostedGuest")
     End Sub
 
     Private Sub BuscarActualizacionesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BuscarActualizacionesToolStripMenuItem.Click
@@ -219,6 +219,8 @@ Public Class frmPrincipal
     Private Sub QuitarImagen(ByVal c As Carta)
         plantilla_actual.lista_imagenes.RemoveAt(pnlCartas.Controls.GetChildIndex(c))
         pnlCartas.Controls.Remove(c)
+        contarCartas()
+        If Not bgwActualizarPagina.IsBusy Then bgwActualizarPagina.RunWorkerAsync(1)
     End Sub
 
     Private dragcursor As Cursor
@@ -484,7 +486,7 @@ Public Class frmPrincipal
         writer = Nothing
         doc = Nothing
         If chkAbrir.Checked Then
-            Process.Start(filename)
+            abrirEnElSistema(filename)
         End If
     End Sub
 
@@ -518,11 +520,11 @@ Public Class frmPrincipal
     End Sub
 
     Private Sub AToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AToolStripMenuItem.Click
-        Process.Start("http://labsk.net/index.php?topic=174007.0")
+        abrirEnElSistema("http://labsk.net/index.php?topic=174007.0")
     End Sub
 
     Private Sub ForoBSKToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForoBSKToolStripMenuItem.Click
-        Process.Start("http://labsk.net/index.php")
+        abrirEnElSistema("http://labsk.net/index.php")
     End Sub
 
     Private Sub btnCrearPDF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCrearPDF.Click
