@@ -388,8 +388,10 @@ Public Class frmPrincipal
         doc.AddTitle("yo5")
         doc.AddHeader("Author", "yooooo")
         Dim writer As PdfWriter
+        Dim fs As FileStream
         Try
-            writer = PdfWriter.GetInstance(doc, New FileStream(filename, FileMode.Create, FileAccess.Write, FileShare.None))
+            fs = New FileStream(filename, FileMode.Create, FileAccess.Write, FileShare.None)
+            writer = PdfWriter.GetInstance(doc, fs)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Exit Sub
@@ -483,6 +485,8 @@ Public Class frmPrincipal
         writer.Flush()
         doc.AddCreator(Me.Text)
         doc.Close()
+        ' The PDF library leaves the file open when the document closes.
+        fs.Close()
         writer = Nothing
         doc = Nothing
         If chkAbrir.Checked Then

@@ -152,6 +152,77 @@ Public Class PrincipalTests
         f.Close()
     End Sub
 
+    Private Function CrearPdf(f As frmPrincipal, nombre As String, Optional cancelar As Boolean = False) As iTextSharp.text.pdf.PdfReader
+        Dim ruta = Path.Combine(dir, nombre)
+        AlAbrirse(Sub(d) Responder(d, ruta, "Save"))
+        f.btnCrearPDF.PerformClick()
+        If cancelar Then
+            Esperar(Function() f.pgbPDF.Value > 0)
+            f.btnCancelar.PerformClick()
+        End If
+        Esperar(Function() f.btnCrearPDF.Enabled)
+        Return New iTextSharp.text.pdf.PdfReader(ruta)
+    End Function
+
+    ''' <summary>
+    ''' The numbers of each image's placement, "a b c d e f cm", on a page.
+    ''' </summary>
+    Private Function Colocaciones(pdf As iTextSharp.text.pdf.PdfReader, pagina As Integer) As List(Of Double())
+        Dim contenido = Text.Encoding.ASCII.GetString(pdf.GetPageContent(pagina))
+        Return Text.RegularExpressions.Regex.Matches(contenido, "((?:-?[\d.]+ ){6})cm\s*/\w+ Do").Cast(Of Text.RegularExpressions.Match).
+            Select(Function(m) m.Groups(1).Value.Trim.Split(" "c).Select(Function(n) Double.Parse(n, Globalization.CultureInfo.InvariantCulture)).ToArray).ToList
+    End Function
+
+    Private Sub Cerca(esperado As Double(), real As Double())
+        Assert.Equal(esperado.Select(Function(n) Math.Round(n)), real.Select(Function(n) Math.Round(n)))
+    End Sub
+
+    <Fact>
+    Sub PdfConUnaPaginaPorHojaEnSuTamañoYLugar()
+        Dim registro = XdgOpenFalso()
+        Guardar(NuevaPlantilla("a4", "A4", False, New objeto With {.x = 10, .y = 20, .ancho = 50, .alto = 70, .columnas = 2, .margen = 5}))
+        Guardar(NuevaPlantilla("a3", "A3", True, New objeto With {.x = 10, .y = 10, .ancho = 50, .alto = 70, .rotar = True}))
+        NuevaImagen(dir, "roja x3.png", Drawing.Color.Red)
+        NuevaImagen(dir, "azul.jpg", Drawing.Color.Blue)
+        Dim f = Abrir()
+        Dim nombres = CType(Campo(f, "lista_plantillas"), List(Of plantilla)).Select(Function(p) p.nombre).ToList
+        Añadir(f, nombres.IndexOf("a4"))
+        Añadir(f, nombres.IndexOf("a3"))
+        f.lstPlantillas.SelectedIndex = 0
+        AñadirImagenes(f, "roja x3.png")
+        f.lstPlantillas.ClearSelected()
+        f.lstPlantillas.SelectedIndex = 1
+        AñadirImagenes(f, "azul.jpg")
+        f.chkAbrir.Checked = True
+        Dim pdf = CrearPdf(f, "cartas.pdf")
+        Assert.Equal(3, pdf.NumberOfPages)
+        Assert.Equal({595, 842, 0}, {pdf.GetPageSize(2).Width, pdf.GetPageSize(2).Height, pdf.GetPageRotation(2)})
+        Assert.Equal({842, 1191, 90}, {pdf.GetPageSize(3).Width, pdf.GetPageSize(3).Height, pdf.GetPageRotation(3)})
+        Dim mm = Function(v As Double) v * 72 / 25.4
+        Dim pagina1 = Colocaciones(pdf, 1)
+        Assert.Equal(2, pagina1.Count)
+        Cerca({mm(50), 0, 0, mm(70), mm(10), 842 - mm(70) - mm(20)}, pagina1(0))
+        Cerca({mm(50), 0, 0, mm(70), mm(65), 842 - mm(70) - mm(20)}, pagina1(1))
+        Assert.Single(Colocaciones(pdf, 2))
+        Cerca({0, mm(50), -mm(70), 0, mm(10) + mm(70), 842 - mm(50) - mm(10)}, Colocaciones(pdf, 3).Single)
+        Assert.Equal(100, f.pgbPDF.Value)
+        Esperar(Function() File.ReadAllText(registro).Length > 0)
+        Assert.Equal(Path.Combine(dir, "cartas.pdf"), File.ReadAllText(registro).Trim)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub CancelarParaElPdf()
+        Guardar(NuevaPlantilla("p", "A4", False, New objeto With {.ancho = 50, .alto = 70}))
+        NuevaImagen(dir, "muchas x10000.png", Drawing.Color.Red)
+        Dim f = Abrir()
+        Añadir(f, 0)
+        f.lstPlantillas.SelectedIndex = 0
+        AñadirImagenes(f, "muchas x10000.png")
+        Assert.InRange(CrearPdf(f, "cancelado.pdf", True).NumberOfPages, 1, 9999)
+        f.Close()
+    End Sub
+
     <Fact>
     Sub AyudaDonarYForoVanAlNavegador()
         Dim registro = XdgOpenFalso()
