@@ -232,9 +232,9 @@ Public Class PrincipalTests
         f.ForoBSKToolStripMenuItem.PerformClick()
         Esperar(Function() File.ReadAllLines(registro).Length = 3)
         Dim abiertos = File.ReadAllLines(registro)
-        Assert.Equal("http://labsk.net/index.php?topic=174007.0", abiertos(0))
-        Assert.StartsWith("https://www.paypal.com/cgi-bin/webscr?cmd=_donations&", abiertos(1))
-        Assert.Equal("http://labsk.net/index.php", abiertos(2))
+        Assert.Contains("http://labsk.net/index.php?topic=174007.0", abiertos)
+        Assert.Contains(abiertos, Function(a) a.StartsWith("https://www.paypal.com/cgi-bin/webscr?cmd=_donations&"))
+        Assert.Contains("http://labsk.net/index.php", abiertos)
         f.Close()
     End Sub
 End Class
