@@ -51,7 +51,7 @@ Public Class ctlPlantilla
         If File.Exists(My.Settings.dir_plantillas & "\" & _plantilla.id & ".xml") Then
             Using Client As New WebClient
                 Dim Datosrecibidos As Byte()
-                Datosrecibidos = Client.UploadFile("http://plantillas.example/pdfcartas2upload.php", My.Settings.dir_plantillas & "\" & _plantilla.id & ".xml")
+                Datosrecibidos = Client.UploadFile(My.Settings.url_plantillas & "pdfcartas2upload.php", My.Settings.dir_plantillas & "\" & _plantilla.id & ".xml")
                 Dim Resultado As String = System.Text.Encoding.UTF8.GetString(Datosrecibidos)
                 MsgBox(Resultado)
             End Using
@@ -72,7 +72,7 @@ Public Class ctlPlantilla
         End If
         Using Client As New WebClient
             Try
-                Client.DownloadFile("http://plantillas.example/pdfcartas2/" & _plantilla_web.id & ".xml", plantilla_web_local)
+                Client.DownloadFile(My.Settings.url_plantillas & "pdfcartas2/" & _plantilla_web.id & ".xml", plantilla_web_local)
                 MsgBox("Archivo descargado.")
                 btnEliminar.Enabled = True
             Catch ex As Exception

@@ -34,7 +34,7 @@ Public Class frmCompartir
             Using wc As New WebClient()
                 AddHandler wc.DownloadProgressChanged, AddressOf downloader_DownloadProgressChanged
                 AddHandler wc.DownloadFileCompleted, AddressOf downloader_DownloadFileCompleted
-                wc.DownloadFileAsync(New Uri("http://plantillas.example/pdfcartas2lista.php"),
+                wc.DownloadFileAsync(New Uri(My.Settings.url_plantillas & "pdfcartas2lista.php"),
                                      Path.GetTempPath & "pdfcartas2_web.xml")
             End Using
         Catch ex As Exception
@@ -71,12 +71,13 @@ Public Class frmCompartir
         Try
 
             ' This must be the same temp path the download writes to.
-            Dim myFileStream As New StreamReader(Path.GetTempPath & "pdfcartas2_web.xml")
+            ' Using closes the file also when it doesn't parse, so the next download can write it.
+            Using myFileStream As New StreamReader(Path.GetTempPath & "pdfcartas2_web.xml")
             Dim mySerializer As New XmlSerializer(listaPlantillasWeb.GetType())
             'Se realiza la deserialización.                    
             listaPlantillasWeb = mySerializer.Deserialize(myFileStream)
 
-            myFileStream.Close()
+            End Using
 
             listaPlantillasWeb = (From p In listaPlantillasWeb Order By p.nombre Select p).ToList
 

@@ -73,7 +73,7 @@ Public Class frmPrincipal
 
     Private Function buscarActualizacion() As List(Of String)
         Try
-            Dim url As String = "https://docs.google.com/uc?export=download&id=ID_ARCHIVO_VERSION"
+            Dim url As String = My.Settings.url_descargas & "ID_ARCHIVO_VERSION"
             Dim nombreArchivo As String = "version.txt"
             Dim descargar As WebClient = New WebClient()
             descargar.DownloadFile(url, Path.GetTempPath + nombreArchivo)
@@ -101,7 +101,7 @@ Public Class frmPrincipal
     End Function
 
     Private Sub descargarActualizacion(ByVal datos As List(Of String))
-        Dim url As String = "https://docs.google.com/uc?export=download&id=" & Uri.EscapeDataString(datos(2))
+        Dim url As String = My.Settings.url_descargas & Uri.EscapeDataString(datos(2))
         Dim nombreArchivo As String = Path.GetFileName(datos(0))
         If String.IsNullOrEmpty(nombreArchivo) Then
             MessageBox.Show("No hay versión nueva para instalar", "Buscar actualizaciones")
@@ -129,6 +129,7 @@ Public Class frmPrincipal
     Private Sub CompartirToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CompartirToolStripMenuItem.Click
         Dim compartir As New frmCompartir
         compartir.ShowDialog()
+        actualizarListaPlantillas()
     End Sub
 
     Private Sub btnAñadirImagenes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAñadirImagenes.Click

@@ -55,6 +55,24 @@ Namespace My
                 Me("dir_plantillas") = value
             End Set
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://plantillas.example/")>  _
+        Public ReadOnly Property url_plantillas() As String
+            Get
+                Return CType(Me("url_plantillas"),String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://docs.google.com/uc?export=download&id=")>  _
+        Public ReadOnly Property url_descargas() As String
+            Get
+                Return CType(Me("url_descargas"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
