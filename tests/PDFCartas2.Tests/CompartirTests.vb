@@ -6,6 +6,10 @@ Imports PDFCartas2
 Public Class CompartirTests
     Private ReadOnly dir As String = NuevaCarpeta()
 
+    Sub New()
+        Global.PDFCartas2.My.Settings("url_plantillas") = "http://127.0.0.1:1/"
+    End Sub
+
     <Fact>
     Sub FilasLocalesConMiniaturaYEliminar()
         Dim p = NuevaPlantilla("con imagen", "A4", False)
@@ -14,6 +18,7 @@ Public Class CompartirTests
         Guardar(NuevaPlantilla("otra", "A4", False))
         Dim f As New frmCompartir
         f.Show()
+        Esperar(Function() f.btnActualizarPlantillasWeb.Enabled)
         Assert.Equal("2", f.lblCantidadPlantillas.Text)
         Dim fila = f.pnlPlantillas.Controls.Cast(Of ctlPlantilla).Single(Function(c) c.plantilla.id = p.id)
         Assert.Equal("con imagen", fila.lblPlantilla.Text)
