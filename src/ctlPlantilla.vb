@@ -50,10 +50,15 @@ Public Class ctlPlantilla
         ' With no local file, nothing is uploaded and no message is shown.
         If File.Exists(My.Settings.dir_plantillas & "\" & _plantilla.id & ".xml") Then
             Using Client As New WebClient
-                Dim Datosrecibidos As Byte()
-                Datosrecibidos = Client.UploadFile(My.Settings.url_plantillas & "pdfcartas2upload.php", My.Settings.dir_plantillas & "\" & _plantilla.id & ".xml")
-                Dim Resultado As String = System.Text.Encoding.UTF8.GetString(Datosrecibidos)
-                MsgBox(Resultado)
+                ' A server that can't be reached or answers an error is reported, as Descargar does.
+                Try
+                    Dim Datosrecibidos As Byte()
+                    Datosrecibidos = Client.UploadFile(My.Settings.url_plantillas & "pdfcartas2upload.php", My.Settings.dir_plantillas & "\" & _plantilla.id & ".xml")
+                    Dim Resultado As String = System.Text.Encoding.UTF8.GetString(Datosrecibidos)
+                    MsgBox(Resultado)
+                Catch ex As Exception
+                    MsgBox(ex.Message)
+                End Try
             End Using
         End If
     End Sub

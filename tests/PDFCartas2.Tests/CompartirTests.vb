@@ -26,6 +26,13 @@ Public Class CompartirTests
         fila.lblPlantilla.Focus()
         Esperar(Function() f.picPlantilla.Image IsNot Nothing)
         Assert.Equal(New Size(85, 120), f.picPlantilla.Image.Size)
+        Dim aviso As String = Nothing
+        AlAbrirse(Sub(d)
+                      aviso = CStr(Campo(d, "msgbox_text"))
+                      Pulsar(d, "OK")
+                  End Sub)
+        fila.btnCompartir.PerformClick()
+        Assert.Contains("refused", aviso)
         AlAbrirse(Sub(d) Pulsar(d, "Yes"))
         fila.btnEliminar.PerformClick()
         Assert.False(File.Exists(Path.Combine(dir, p.id & ".xml")))
