@@ -31,7 +31,9 @@ Public Class frmPlantillas
         ' Dibujar la plantilla actual
         If plantilla_actual IsNot Nothing Then
             Dim imagen As Bitmap = crearImagen(plantilla_actual, objeto_actual)
+            Dim anterior As Image = picPlantilla.Image
             picPlantilla.Image = imagen
+            If anterior IsNot Nothing Then anterior.Dispose()
             ClearMemory()
         End If
     End Sub
@@ -103,6 +105,7 @@ Public Class frmPlantillas
 
 
             ' Liberar memoria
+            g.Dispose()
             ClearMemory()
 
             Return imagen
@@ -274,10 +277,10 @@ Public Class frmPlantillas
     Private Sub txtObjetoAncho_TextChanged(sender As Object, e As EventArgs) Handles txtObjetoAncho.TextChanged
         If Not seleccionado Then
             If IsNumeric(txtObjetoAncho.Text) Then
-                ' Dots become commas before CDbl, which parses with the current culture. With a
-                ' comma decimal separator, "12.5" and "12,5" both give 12.5. Text that IsNumeric
-                ' rejects is ignored and the previous value stays.
-                objeto_actual.ancho = CDbl(txtObjetoAncho.Text.Replace(".", ","))
+                ' Dots become the current culture's decimal separator before CDbl, which parses
+                ' with that culture. With a comma decimal separator, "12.5" and "12,5" both give
+                ' 12.5. Text that IsNumeric rejects is ignored and the previous value stays.
+                objeto_actual.ancho = CDbl(txtObjetoAncho.Text.Replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator))
                 cambios = True
                 dibujarPlantilla()
             End If
@@ -287,7 +290,7 @@ Public Class frmPlantillas
     Private Sub txtObjetoAlto_TextChanged(sender As Object, e As EventArgs) Handles txtObjetoAlto.TextChanged
         If Not seleccionado Then
             If IsNumeric(txtObjetoAlto.Text) Then
-                objeto_actual.alto = CDbl(txtObjetoAlto.Text.Replace(".", ","))
+                objeto_actual.alto = CDbl(txtObjetoAlto.Text.Replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator))
                 cambios = True
                 dibujarPlantilla()
             End If
@@ -297,7 +300,7 @@ Public Class frmPlantillas
     Private Sub txtObjetoX_TextChanged(sender As Object, e As EventArgs) Handles txtObjetoX.TextChanged
         If Not seleccionado Then
             If IsNumeric(txtObjetoX.Text) Then
-                objeto_actual.x = CDbl(txtObjetoX.Text.Replace(".", ","))
+                objeto_actual.x = CDbl(txtObjetoX.Text.Replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator))
                 cambios = True
                 dibujarPlantilla()
             End If
@@ -307,7 +310,7 @@ Public Class frmPlantillas
     Private Sub txtObjetoY_TextChanged(sender As Object, e As EventArgs) Handles txtObjetoY.TextChanged
         If Not seleccionado Then
             If IsNumeric(txtObjetoY.Text) Then
-                objeto_actual.y = CDbl(txtObjetoY.Text.Replace(".", ","))
+                objeto_actual.y = CDbl(txtObjetoY.Text.Replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator))
                 cambios = True
                 dibujarPlantilla()
             End If
@@ -425,7 +428,7 @@ Public Class frmPlantillas
     Private Sub txtObjetoMargen_TextChanged(sender As Object, e As EventArgs) Handles txtObjetoMargen.TextChanged
         If Not seleccionado Then
             If IsNumeric(txtObjetoMargen.Text) Then
-                objeto_actual.margen = CDbl(txtObjetoMargen.Text.Replace(".", ","))
+                objeto_actual.margen = CDbl(txtObjetoMargen.Text.Replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator))
                 cambios = True
                 dibujarPlantilla()
             End If
@@ -504,6 +507,8 @@ Public Class frmPlantillas
 
             If lstObjetos.Items.Count > 0 Then
                 lstObjetos.SelectedIndex = 0
+            Else
+                dibujarPlantilla()
             End If
 
             cambios = True

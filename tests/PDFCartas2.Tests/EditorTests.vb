@@ -79,6 +79,11 @@ Public Class EditorTests
         Assert.False(f.txtObjetoMargen.Enabled)
         f.txtObjetoAncho.Text = "doce"
         Assert.Equal(10, Actual.objetos(0).ancho)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        f.txtObjetoAncho.Text = "12.5"
+        f.btn5.PerformClick()
+        Assert.Equal({12.5, 98.75, 143.5}, {Actual.objetos(0).ancho, Actual.objetos(0).x, Actual.objetos(0).y})
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
         NuevaImagen(dir, "medida.png", Color.White, 600, 900)
         f.ofdImagen.InitialDirectory = dir
         AlAbrirse(Sub(d) Responder(d, "medida.png", "Open"))
