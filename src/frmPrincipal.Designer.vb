@@ -361,6 +361,7 @@ Partial Class frmPrincipal
         'bgwImagnees
         '
         Me.bgwImagnees.WorkerReportsProgress = True
+        Me.bgwImagnees.WorkerSupportsCancellation = True
         '
         'ForoBSKToolStripMenuItem
         '

@@ -10,6 +10,8 @@ Public Class frmPrincipal
     Dim lista_plantillas_web As New List(Of plantilla)
     Dim algunaNo300 As Boolean = False
     Dim plantilla_actual As plantilla_pdf = Nothing
+    ' Set while a load of the cards is stopped, so that it starts again when it ends.
+    Dim recargarImagenes As Boolean = False
 
     Private Sub frmPrincipal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = Me.Text & " " & My.Application.Info.Version.Major.ToString & "." & My.Application.Info.Version.Minor.ToString
@@ -24,22 +26,23 @@ Public Class frmPrincipal
     Private Sub actualizarListaPlantillas()
         lista_plantillas = New List(Of plantilla)
         For Each archivo As String In Directory.GetFiles(My.Settings.dir_plantillas, "*.xml")
-            Dim sr As New StreamReader(archivo)
             Dim p As New plantilla
-            Dim sx As New XmlSerializer(p.GetType)
-            p = sx.Deserialize(sr)
-            sr.Close()
+            ' Using closes the file also when it doesn't parse.
+            Using sr As New StreamReader(archivo)
+                Dim sx As New XmlSerializer(p.GetType)
+                p = sx.Deserialize(sr)
+            End Using
             lista_plantillas.Add(p)
         Next
         lista_plantillas_web = New List(Of plantilla)
         ' The web folder exists only after a first download.
         If Not Directory.Exists(My.Settings.dir_plantillas & "/web") Then Exit Sub
         For Each archivo As String In Directory.GetFiles(My.Settings.dir_plantillas & "/web", "*.xml")
-            Dim sr As New StreamReader(archivo)
             Dim p As New plantilla
-            Dim sx As New XmlSerializer(p.GetType)
-            p = sx.Deserialize(sr)
-            sr.Close()
+            Using sr As New StreamReader(archivo)
+                Dim sx As New XmlSerializer(p.GetType)
+                p = sx.Deserialize(sr)
+            End Using
             lista_plantillas_web.Add(p)
         Next
     End Sub
@@ -150,14 +153,14 @@ Public Class frmPrincipal
                 End If
                 plantilla_actual.lista_imagenes.Add(im)
             Next
-            pnlCartas.Controls.Clear()
-            bgwImagnees.RunWorkerAsync(plantilla_actual.lista_imagenes)
+            actualizarImagenes()
         End If
     End Sub
 
     Private Sub bgwImagnees_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwImagnees.DoWork
         Dim contador As Integer = 0
         For Each archivo As imagen In DirectCast(e.Argument, List(Of imagen))
+            If bgwImagnees.CancellationPending Then Exit For
             If File.Exists(archivo.ruta) Then
                 Dim c As New Carta()
                 ToolTip1.SetToolTip(c.PicImagen, Path.GetFileName(archivo.ruta))
@@ -190,6 +193,12 @@ Public Class frmPrincipal
     End Sub
 
     Private Sub bgwImagnees_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwImagnees.RunWorkerCompleted
+        ' Stopped by actualizarImagenes: the cards are loaded again for the template now chosen.
+        If recargarImagenes Then
+            recargarImagenes = False
+            actualizarImagenes()
+            Exit Sub
+        End If
         contarCartas()
         If Not bgwActualizarPagina.IsBusy Then bgwActualizarPagina.RunWorkerAsync(1)
     End Sub
@@ -292,8 +301,15 @@ Public Class frmPrincipal
 
     Private Sub actualizarImagenes()
         pnlCartas.Controls.Clear()
+        ' A load still running is stopped first; its RunWorkerCompleted calls this again.
+        If bgwImagnees.IsBusy Then
+            recargarImagenes = True
+            bgwImagnees.CancelAsync()
+            Exit Sub
+        End If
         If lstPlantillas.SelectedIndex > -1 Then
-            bgwImagnees.RunWorkerAsync(plantilla_actual.lista_imagenes)
+            ' The worker reads its own copy, as the list changes while it runs.
+            bgwImagnees.RunWorkerAsync(New List(Of imagen)(plantilla_actual.lista_imagenes))
             If Not bgwActualizarPagina.IsBusy Then
                 bgwActualizarPagina.RunWorkerAsync(1)
             End If
@@ -338,21 +354,23 @@ Public Class frmPrincipal
                         g.FillRectangle(c, mmToPixels(obj.x + colItem * (obj.ancho_rotado + obj.margen)), mmToPixels(obj.y + contItem * (obj.alto_rotado + obj.margen)), _
                                         mmToPixels(obj.ancho_rotado), mmToPixels(obj.alto_rotado))
                         If inicio_imagen <= p.numero_imagenes - 1 AndAlso File.Exists(p.imagen(inicio_imagen).ruta) Then
-                            Dim im As System.Drawing.Image = System.Drawing.Image.FromFile(p.imagen(inicio_imagen).ruta)
+                            Using im As System.Drawing.Image = System.Drawing.Image.FromFile(p.imagen(inicio_imagen).ruta)
 
-                            If obj.rotar Then
-                                im.RotateFlip(RotateFlipType.Rotate270FlipNone)
-                                g.DrawImage(im, mmToPixels(obj.x + colItem * (obj.ancho_rotado + obj.margen)), mmToPixels(obj.y + contItem * (obj.alto_rotado + obj.margen)), _
-                                            mmToPixels(obj.ancho_rotado), mmToPixels(obj.alto_rotado))
-                            Else
-                                g.DrawImage(im, mmToPixels(obj.x + colItem * (obj.ancho_rotado + obj.margen)), mmToPixels(obj.y + contItem * (obj.alto_rotado + obj.margen)), _
-                                            mmToPixels(obj.ancho_rotado), mmToPixels(obj.alto_rotado))
-                            End If
+                                If obj.rotar Then
+                                    im.RotateFlip(RotateFlipType.Rotate270FlipNone)
+                                    g.DrawImage(im, mmToPixels(obj.x + colItem * (obj.ancho_rotado + obj.margen)), mmToPixels(obj.y + contItem * (obj.alto_rotado + obj.margen)), _
+                                                mmToPixels(obj.ancho_rotado), mmToPixels(obj.alto_rotado))
+                                Else
+                                    g.DrawImage(im, mmToPixels(obj.x + colItem * (obj.ancho_rotado + obj.margen)), mmToPixels(obj.y + contItem * (obj.alto_rotado + obj.margen)), _
+                                                mmToPixels(obj.ancho_rotado), mmToPixels(obj.alto_rotado))
+                                End If
+                            End Using
                         End If
                         inicio_imagen += 1
                     Next
                 Next
             Next
+            g.Dispose()
             ClearMemory()
             Return img
         Else

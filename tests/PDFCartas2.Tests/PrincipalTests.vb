@@ -193,6 +193,13 @@ Public Class PrincipalTests
         f.lstPlantillas.ClearSelected()
         f.lstPlantillas.SelectedIndex = 1
         AñadirImagenes(f, "azul.jpg")
+        ' Another template chosen while the cards still load gets its own cards.
+        f.lstPlantillas.ClearSelected()
+        f.lstPlantillas.SelectedIndex = 0
+        f.lstPlantillas.ClearSelected()
+        f.lstPlantillas.SelectedIndex = 1
+        Esperar(Function() Not f.bgwImagnees.IsBusy)
+        Assert.Equal("azul.jpg", Path.GetFileName(CType(f.pnlCartas.Controls.Cast(Of Carta).Single.Tag, imagen).ruta))
         f.chkAbrir.Checked = True
         Dim pdf = CrearPdf(f, "cartas.pdf")
         Assert.Equal(3, pdf.NumberOfPages)
