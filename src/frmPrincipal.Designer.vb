@@ -57,7 +57,7 @@ Partial Class frmPrincipal
         Me.chkAbrir = New System.Windows.Forms.CheckBox()
         Me.btnCancelar = New System.Windows.Forms.Button()
         Me.btnCrearPDF = New System.Windows.Forms.Button()
-        Me.bgwImagnees = New System.ComponentModel.BackgroundWorker()
+        Me.bgwImagenes = New System.ComponentModel.BackgroundWorker()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.bgwActualizarPagina = New System.ComponentModel.BackgroundWorker()
         Me.ForoBSKToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -358,10 +358,10 @@ Partial Class frmPrincipal
         Me.btnCrearPDF.Text = "Crear PDF"
         Me.btnCrearPDF.UseVisualStyleBackColor = True
         '
-        'bgwImagnees
+        'bgwImagenes
         '
-        Me.bgwImagnees.WorkerReportsProgress = True
-        Me.bgwImagnees.WorkerSupportsCancellation = True
+        Me.bgwImagenes.WorkerReportsProgress = True
+        Me.bgwImagenes.WorkerSupportsCancellation = True
         '
         'ForoBSKToolStripMenuItem
         '
@@ -446,7 +446,7 @@ Partial Class frmPrincipal
     Friend WithEvents btnCancelar As System.Windows.Forms.Button
     Friend WithEvents btnCrearPDF As System.Windows.Forms.Button
     Friend WithEvents pnlCartas As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents bgwImagnees As System.ComponentModel.BackgroundWorker
+    Friend WithEvents bgwImagenes As System.ComponentModel.BackgroundWorker
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents bgwActualizarPagina As System.ComponentModel.BackgroundWorker
     Friend WithEvents AToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

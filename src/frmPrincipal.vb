@@ -157,10 +157,10 @@ Public Class frmPrincipal
         End If
     End Sub
 
-    Private Sub bgwImagnees_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwImagnees.DoWork
+    Private Sub bgwImagenes_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwImagenes.DoWork
         Dim contador As Integer = 0
         For Each archivo As imagen In DirectCast(e.Argument, List(Of imagen))
-            If bgwImagnees.CancellationPending Then Exit For
+            If bgwImagenes.CancellationPending Then Exit For
             If File.Exists(archivo.ruta) Then
                 Dim c As New Carta()
                 ToolTip1.SetToolTip(c.PicImagen, Path.GetFileName(archivo.ruta))
@@ -177,7 +177,7 @@ Public Class frmPrincipal
                 AddHandler c.NumeroDeCartasActualizado, AddressOf NumeroDeCartasActualizado
                 AddHandler c.seleccionado, AddressOf childs_MouseDown
                 AddHandler c.quitarImagen, AddressOf QuitarImagen
-                bgwImagnees.ReportProgress(contador, c)
+                bgwImagenes.ReportProgress(contador, c)
             End If
         Next
     End Sub
@@ -187,12 +187,12 @@ Public Class frmPrincipal
         Return False
     End Function
 
-    Private Sub bgwImagnees_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bgwImagnees.ProgressChanged
+    Private Sub bgwImagenes_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bgwImagenes.ProgressChanged
         pnlCartas.Controls.Add(e.UserState)
         contarCartas()
     End Sub
 
-    Private Sub bgwImagnees_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwImagnees.RunWorkerCompleted
+    Private Sub bgwImagenes_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwImagenes.RunWorkerCompleted
         ' Stopped by actualizarImagenes: the cards are loaded again for the template now chosen.
         If recargarImagenes Then
             recargarImagenes = False
@@ -302,14 +302,14 @@ Public Class frmPrincipal
     Private Sub actualizarImagenes()
         pnlCartas.Controls.Clear()
         ' A load still running is stopped first; its RunWorkerCompleted calls this again.
-        If bgwImagnees.IsBusy Then
+        If bgwImagenes.IsBusy Then
             recargarImagenes = True
-            bgwImagnees.CancelAsync()
+            bgwImagenes.CancelAsync()
             Exit Sub
         End If
         If lstPlantillas.SelectedIndex > -1 Then
             ' The worker reads its own copy, as the list changes while it runs.
-            bgwImagnees.RunWorkerAsync(New List(Of imagen)(plantilla_actual.lista_imagenes))
+            bgwImagenes.RunWorkerAsync(New List(Of imagen)(plantilla_actual.lista_imagenes))
             If Not bgwActualizarPagina.IsBusy Then
                 bgwActualizarPagina.RunWorkerAsync(1)
             End If

@@ -28,7 +28,7 @@ Public Class PrincipalTests
         f.ofdImagenes.InitialDirectory = dir
         AlAbrirse(Sub(d) Responder(d, String.Join(" ", nombres.Select(Function(n) """" & n & """")), "Open"))
         f.btnAñadirImagenes.PerformClick()
-        Esperar(Function() Not f.bgwImagnees.IsBusy AndAlso Not f.bgwActualizarPagina.IsBusy AndAlso f.pnlCartas.Controls.Count = nombres.Length)
+        Esperar(Function() Not f.bgwImagenes.IsBusy AndAlso Not f.bgwActualizarPagina.IsBusy AndAlso f.pnlCartas.Controls.Count = nombres.Length)
     End Sub
 
     Private Function Color(f As frmPrincipal, x As Double, y As Double) As Color
@@ -198,7 +198,7 @@ Public Class PrincipalTests
         f.lstPlantillas.SelectedIndex = 0
         f.lstPlantillas.ClearSelected()
         f.lstPlantillas.SelectedIndex = 1
-        Esperar(Function() Not f.bgwImagnees.IsBusy)
+        Esperar(Function() Not f.bgwImagenes.IsBusy)
         Assert.Equal("azul.jpg", Path.GetFileName(CType(f.pnlCartas.Controls.Cast(Of Carta).Single.Tag, imagen).ruta))
         f.chkAbrir.Checked = True
         Dim pdf = CrearPdf(f, "cartas.pdf")
