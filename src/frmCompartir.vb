@@ -72,10 +72,10 @@ Public Class frmCompartir
 
             ' This must be the same temp path the download writes to.
             ' Using closes the file also when it doesn't parse, so the next download can write it.
-            Using myFileStream As New StreamReader(Path.GetTempPath & "pdfcartas2_web.xml")
+            Using sr As New StreamReader(Path.GetTempPath & "pdfcartas2_web.xml")
             Dim mySerializer As New XmlSerializer(listaPlantillasWeb.GetType())
             'Se realiza la deserialización.                    
-            listaPlantillasWeb = mySerializer.Deserialize(myFileStream)
+            listaPlantillasWeb = mySerializer.Deserialize(sr)
 
             End Using
 

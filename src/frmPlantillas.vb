@@ -20,7 +20,7 @@ Public Class frmPlantillas
     ''' <summary>
     ''' Without a set, existing template folder, the list starts empty.
     ''' </summary>
-    Private Sub frmPrincipal_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmPlantillas_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Cargar las palntillas si existe la ruta
         If Not String.IsNullOrEmpty(My.Settings.dir_plantillas) And IO.Directory.Exists(My.Settings.dir_plantillas) Then
             cargarPlantillas(listaPlantillas, lstPlantillas, Nothing)

@@ -247,19 +247,19 @@ Public Class frmPrincipal
         dragcursor.Dispose()
     End Sub
 
-    Private Sub FlowLayoutPanel1_GiveFeedback(ByVal sender As Object, ByVal e As System.Windows.Forms.GiveFeedbackEventArgs) Handles pnlCartas.GiveFeedback
+    Private Sub pnlCartas_GiveFeedback(ByVal sender As Object, ByVal e As System.Windows.Forms.GiveFeedbackEventArgs) Handles pnlCartas.GiveFeedback
         'Use a custom cursor
         e.UseDefaultCursors = False
         Cursor.Current = dragcursor
     End Sub
 
-    Private Sub FlowLayoutPanel1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles pnlCartas.DragEnter
+    Private Sub pnlCartas_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles pnlCartas.DragEnter
         If (e.AllowedEffect = DragDropEffects.Move) AndAlso e.Data.GetDataPresent(dragtype) Then
             e.Effect = DragDropEffects.Move
         End If
     End Sub
 
-    Private Sub FlowLayoutPanel1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles pnlCartas.DragDrop
+    Private Sub pnlCartas_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles pnlCartas.DragDrop
         Dim c As Carta = e.Data.GetData(dragtype)
         Dim t As Carta = pnlCartas.GetChildAtPoint(pnlCartas.PointToClient(New Point(e.X, e.Y)))
         If t IsNot Nothing Then

@@ -122,7 +122,7 @@ Public Class PrincipalTests
 
         f.GetType.GetField("dragtype", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, GetType(Carta))
         Dim destino = f.pnlCartas.PointToScreen(cartas(1).Location + New Size(5, 5))
-        Llamar(f, "FlowLayoutPanel1_DragDrop", f.pnlCartas, New DragEventArgs(New DataObject(cartas(2)), 0, destino.X, destino.Y, DragDropEffects.Move, DragDropEffects.Move))
+        Llamar(f, "pnlCartas_DragDrop", f.pnlCartas, New DragEventArgs(New DataObject(cartas(2)), 0, destino.X, destino.Y, DragDropEffects.Move, DragDropEffects.Move))
         Assert.Equal({cartas(2), cartas(1)}, f.pnlCartas.Controls.Cast(Of Carta))
         Igual(Drawing.Color.Green, Color(f, 25, 35))
         Igual(Drawing.Color.Red, Color(f, 75, 35))
