@@ -62,7 +62,7 @@ Partial Class frmPrincipal
         Me.bgwActualizarPagina = New System.ComponentModel.BackgroundWorker()
         Me.ForoBSKToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
-        Me.AToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AyudaDePDFCartas2ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1.SuspendLayout()
         Me.StatusStrip1.SuspendLayout()
         Me.TabControl1.SuspendLayout()
@@ -117,7 +117,7 @@ Partial Class frmPrincipal
         '
         'AyudaToolStripMenuItem
         '
-        Me.AyudaToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AToolStripMenuItem, Me.DonarToolStripMenuItem, Me.ToolStripSeparator1, Me.BuscarActualizacionesToolStripMenuItem, Me.ToolStripSeparator3, Me.ForoBSKToolStripMenuItem})
+        Me.AyudaToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AyudaDePDFCartas2ToolStripMenuItem, Me.DonarToolStripMenuItem, Me.ToolStripSeparator1, Me.BuscarActualizacionesToolStripMenuItem, Me.ToolStripSeparator3, Me.ForoBSKToolStripMenuItem})
         Me.AyudaToolStripMenuItem.Name = "AyudaToolStripMenuItem"
         Me.AyudaToolStripMenuItem.Size = New System.Drawing.Size(53, 20)
         Me.AyudaToolStripMenuItem.Text = "Ayuda"
@@ -375,11 +375,11 @@ Partial Class frmPrincipal
         Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
         Me.ToolStripSeparator3.Size = New System.Drawing.Size(189, 6)
         '
-        'AToolStripMenuItem
+        'AyudaDePDFCartas2ToolStripMenuItem
         '
-        Me.AToolStripMenuItem.Name = "AToolStripMenuItem"
-        Me.AToolStripMenuItem.Size = New System.Drawing.Size(193, 22)
-        Me.AToolStripMenuItem.Text = "Ayuda de PDF Cartas 2"
+        Me.AyudaDePDFCartas2ToolStripMenuItem.Name = "AyudaDePDFCartas2ToolStripMenuItem"
+        Me.AyudaDePDFCartas2ToolStripMenuItem.Size = New System.Drawing.Size(193, 22)
+        Me.AyudaDePDFCartas2ToolStripMenuItem.Text = "Ayuda de PDF Cartas 2"
         '
         'frmPrincipal
         '
@@ -449,7 +449,7 @@ Partial Class frmPrincipal
     Friend WithEvents bgwImagenes As System.ComponentModel.BackgroundWorker
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents bgwActualizarPagina As System.ComponentModel.BackgroundWorker
-    Friend WithEvents AToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AyudaDePDFCartas2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ForoBSKToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 

@@ -542,7 +542,7 @@ Public Class frmPrincipal
         ClearMemory()
     End Sub
 
-    Private Sub AToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AToolStripMenuItem.Click
+    Private Sub AyudaDePDFCartas2ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AyudaDePDFCartas2ToolStripMenuItem.Click
         abrirEnElSistema("http://labsk.net/index.php?topic=174007.0")
     End Sub
 

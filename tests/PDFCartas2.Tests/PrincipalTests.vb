@@ -234,7 +234,7 @@ Public Class PrincipalTests
     Sub AyudaDonarYForoVanAlNavegador()
         Dim registro = XdgOpenFalso()
         Dim f = Abrir()
-        f.AToolStripMenuItem.PerformClick()
+        f.AyudaDePDFCartas2ToolStripMenuItem.PerformClick()
         f.DonarToolStripMenuItem.PerformClick()
         f.ForoBSKToolStripMenuItem.PerformClick()
         Esperar(Function() File.ReadAllLines(registro).Length = 3)
