@@ -44,9 +44,8 @@ Public Class frmPlantillas
     ''' </summary>
     Private Function crearImagen(p As plantilla, oa As objeto, Optional vistaPrevia As Boolean = False) As Image
         If p IsNot Nothing Then
-            Dim pl As plantilla = p
             ' Dibujar la plantilla actual
-            Dim imagen As New Bitmap(mmToPixels(pl.ancho), mmToPixels(pl.alto))
+            Dim imagen As New Bitmap(mmToPixels(p.ancho), mmToPixels(p.alto))
 
             ' Margins come from the nudMargen controls, not from p. Every template drawn here,
             ' including the thumbnails written on close, uses the margins currently on screen.
@@ -54,16 +53,14 @@ Public Class frmPlantillas
             ' Dibujar el fondo
             g.Clear(Color.LightGray)
             ' Dibujar los margenes
-            g.FillRectangle(Brushes.White, mmToPixels(nudMargen4.Value), mmToPixels(nudMargen1.Value), mmToPixels(pl.ancho - nudMargen2.Value - nudMargen4.Value), mmToPixels(pl.alto - nudMargen1.Value - nudMargen3.Value))
+            g.FillRectangle(Brushes.White, mmToPixels(nudMargen4.Value), mmToPixels(nudMargen1.Value), mmToPixels(p.ancho - nudMargen2.Value - nudMargen4.Value), mmToPixels(p.alto - nudMargen1.Value - nudMargen3.Value))
 
             ' Dibujar los objetos
-            Dim i As Integer = 0
-
             ' Not reset per object, so one object's shading sequence continues from the previous
             ' object.
             Dim n_objeto As Integer = 0
 
-            For Each o In pl.objetos
+            For Each o In p.objetos
 
                 ' For each repeticiones
                 For r As Integer = 0 To o.filas - 1
@@ -98,9 +95,6 @@ Public Class frmPlantillas
                         n_objeto += 1
                     Next
                 Next
-
-
-                i += 1
             Next
 
 

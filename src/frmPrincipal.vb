@@ -139,7 +139,6 @@ Public Class frmPrincipal
         If ofdImagenes.ShowDialog = Windows.Forms.DialogResult.OK Then
             For Each archivo As String In ofdImagenes.FileNames
                 Dim nombre As String = Path.GetFileName(archivo)
-                Dim numeroCartas As Integer = pnlCartas.Controls.Count
                 Dim im As New imagen
                 im.ruta = archivo
                 im.copias = 1
@@ -325,8 +324,7 @@ Public Class frmPrincipal
 
     Private Function dibujarPlantilla(ByVal p As plantilla_pdf, Optional ByVal pagina As Integer = 1) As System.Drawing.Image
         If p IsNot Nothing Then
-            Dim img As Bitmap = crearImagen(p, (pagina - 1) * p.plantilla.total_imagenes)
-            Return img
+            Return crearImagen(p, (pagina - 1) * p.plantilla.total_imagenes)
         Else
             Return Nothing
         End If
@@ -417,16 +415,11 @@ Public Class frmPrincipal
         End Try
         doc.Open()
         Dim cb As PdfContentByte = writer.DirectContent
-        Dim contador As Integer = 0
-        Dim resolucion As Single = 1
-        Dim escala As Single = 1
-        Dim calidad As Integer = 0
         Dim contadorPag As Integer = 0
         Dim numeroImagenes As Integer = 0
         For Each tm As plantilla_pdf In proyecto.lista_plantillas
             contadorPag = 0
             While contadorPag < tm.numero_imagenes
-                contador += 1
                 If tm.plantilla.tipo = "A3" Then
                     If tm.plantilla.horizontal Then
                         doc.SetPageSize(PageSize.A3.Rotate)
