@@ -6,7 +6,7 @@ Imports System.Xml.Serialization
 ''' images, template thumbnails kept as PNG bytes, and loading the template folder.
 ''' </summary>
 Module Funciones
-    Private Const PPP As Double = 300
+    Public Const PPP As Double = 300
     Private Const MM_POR_PULGADA As Double = 25.4
 
     Public Function mmToPixels(mm As Double) As Integer

@@ -84,7 +84,7 @@ Public Class frmPrincipal
             Dim datos() As String = sr.ReadLine.Split(";")
             sr.Close()
             sr.Dispose()
-            File.Delete(Path.GetTempPath + "version.txt")
+            File.Delete(Path.GetTempPath + nombreArchivo)
             Dim version_actualizacion_mayor As Integer = datos(1).Split(".")(0)
             Dim version_actualizacion_menor As Integer = datos(1).Split(".")(1)
             If version_actualizacion_mayor > My.Application.Info.Version.Major _
@@ -164,7 +164,7 @@ Public Class frmPrincipal
                 Dim c As New Carta()
                 ToolTip1.SetToolTip(c.PicImagen, Path.GetFileName(archivo.ruta))
                 Dim q As System.Drawing.Image = System.Drawing.Image.FromFile(archivo.ruta)
-                If CInt(q.HorizontalResolution) <> 300 Then
+                If CInt(q.HorizontalResolution) <> PPP Then
                     algunaNo300 = True
                 End If
                 c.PicImagen.Image = q.GetThumbnailImage((q.Width * 150) / q.Height, 150, myCallback, IntPtr.Zero)
@@ -453,17 +453,17 @@ Public Class frmPrincipal
                             Dim posy As Single = 0
 
                             If item.ancho > -1 And item.alto > -1 Then
-                                imagen.SetDpi(300, 300)
+                                imagen.SetDpi(PPP, PPP)
                                 anchoRe = Utilities.MillimetersToPoints(item.ancho)
                                 altoRe = Utilities.MillimetersToPoints(item.alto)
                                 imagen.ScaleAbsoluteWidth(anchoRe)
                                 imagen.ScaleAbsoluteHeight(altoRe)
                             ElseIf item.ancho > -1 Then
-                                imagen.SetDpi(300, 300)
+                                imagen.SetDpi(PPP, PPP)
                                 anchoRe = Utilities.MillimetersToPoints(item.ancho)
                                 imagen.ScalePercent(anchoRe * 100 / imagen.PlainWidth)
                             ElseIf item.alto > -1 Then
-                                imagen.SetDpi(300, 300)
+                                imagen.SetDpi(PPP, PPP)
                                 altoRe = Utilities.MillimetersToPoints(item.alto)
                                 imagen.ScalePercent(altoRe * 100 / imagen.PlainHeight)
                             Else
