@@ -41,14 +41,14 @@ Public Class objeto
     Public Function ancho_rotado() As Double
         ' Rotating 90 degrees swaps width and height, so every layout size must go through
         ' these functions.
-        Return If(_rotar, _alto, _ancho)
+        Return If(rotar, alto, ancho)
     End Function
 
     ''' <summary>
     ''' Devuelve el alto del objeto, teniendo en cuenta si está rotado
     ''' </summary>
     Public Function alto_rotado() As Double
-        Return If(_rotar, _ancho, _alto)
+        Return If(rotar, ancho, alto)
     End Function
 
     ''' <summary>
@@ -56,12 +56,12 @@ Public Class objeto
     ''' En caso de que el objeto se repita, volverá a repetirse a partir de su borde izquierdo 
     ''' </summary>
     Public Function ancho_total() As Double
-        If (_filas = 1 And _columnas = 1) Then
+        If (filas = 1 And columnas = 1) Then
             ancho_total = Me.ancho_rotado
         Else
             ' Every column but the last adds one margen. Example: ancho 10, alto 20, rotated,
             ' 3 columns, margen 2 gives 20*3 + 2*2 = 64.
-            ancho_total = (Me.ancho_rotado() * _columnas) + (_margen * (_columnas - 1))
+            ancho_total = (Me.ancho_rotado() * columnas) + (margen * (columnas - 1))
         End If
     End Function
 
@@ -70,12 +70,12 @@ Public Class objeto
     ''' En caso de que el objeto se repita, volverá a repetirse a partir de su borde superior
     ''' </summary>
     Public Function alto_total() As Double
-        If (_filas = 1 And _columnas = 1) Then
+        If (filas = 1 And columnas = 1) Then
             alto_total = Me.alto_rotado
         Else
             ' Same rule with filas. Example: alto 10, not rotated, 4 rows, margen 1 gives 10*4
             ' + 1*3 = 43.
-            alto_total = (Me.alto_rotado() * _filas) + (_margen * (_filas - 1))
+            alto_total = (Me.alto_rotado() * filas) + (margen * (filas - 1))
         End If
     End Function
 
@@ -114,25 +114,25 @@ Public Class plantilla
     ''' value, is measured as A4.
     ''' </summary>
     Public Function ancho() As Integer
-        If _tipo = "A3" Then
-            Return If(_horizontal, 420, 297)
+        If tipo = "A3" Then
+            Return If(horizontal, 420, 297)
         Else
-            Return If(_horizontal, 297, 210)
+            Return If(horizontal, 297, 210)
         End If
     End Function
 
     Public Function alto() As Integer
-        If _tipo = "A3" Then
-            Return If(_horizontal, 297, 420)
+        If tipo = "A3" Then
+            Return If(horizontal, 297, 420)
         Else
-            Return If(_horizontal, 210, 297)
+            Return If(horizontal, 210, 297)
         End If
     End Function
 
     'Devuelve el total de imágenes, teniendo en cuenta que la repetición del objeto p.ej. número multiplica el total
     Public Function total_imagenes() As Integer
         total_imagenes = 0
-        For Each obj In _objetos
+        For Each obj In objetos
             ' Each repetition is a separate image slot, so 2 rows by 3 columns counts as 6.
             total_imagenes = total_imagenes + (obj.filas * obj.columnas)
         Next
@@ -152,7 +152,7 @@ Public Class plantilla_pdf
     ''' </summary>
     Public Function numero_imagenes() As Integer
         numero_imagenes = 0
-        For Each img In _lista_imagenes
+        For Each img In lista_imagenes
             ' An image with copias 3 takes three slots.
             numero_imagenes = numero_imagenes + img.copias
         Next
@@ -166,7 +166,7 @@ Public Class plantilla_pdf
         ' 2, positions 0 to 2 return the first image, 3 and 4 the second, and 5 or more return
         ' Nothing. An image with 0 copias is never returned.
         Dim i As Integer = -1
-        For Each im In _lista_imagenes
+        For Each im In lista_imagenes
             i = i + im.copias
             If i >= pos Then Return im
         Next
@@ -183,7 +183,7 @@ Public Class pdf
     'Devuelve el total de imágenes, teniendo en cuenta las copias de cada una
     Public Function numero_imagenes() As Integer
         numero_imagenes = 0
-        For Each pla In _lista_plantillas
+        For Each pla In lista_plantillas
             ' Total over all templates, with copies counted.
             numero_imagenes += pla.numero_imagenes
         Next
