@@ -442,8 +442,7 @@ Public Class frmPrincipal
                             End If
                             Dim imagen As iTextSharp.text.Image
                             If String.IsNullOrEmpty(tm.imagen(contadorPag).ruta) Then
-                                Dim v As System.Drawing.Image = New Bitmap(1, 1)
-                                imagen = iTextSharp.text.Image.GetInstance(imageToByteArray(v))
+                                imagen = iTextSharp.text.Image.GetInstance(imageToByteArray(New Bitmap(1, 1)))
                             Else
                                 imagen = iTextSharp.text.Image.GetInstance(tm.imagen(contadorPag).ruta)
                             End If
